@@ -15,5 +15,6 @@ namespace BRASARA
         OpenOrder = 1,
         SettledOrder = 2,
         VoidedOrder = 3,
+        osXMLDelayedOrder = 4,
     }
 }

@@ -26,5 +26,16 @@ namespace BRASARA
         GiftCertificate = 11,
         Complimentary = 12,
         PMSRoomCharge = 13,
+        PAID_BY_FREE = 14,
+        PAID_BY_CREDIT = 15,
+        PAID_BY_PRIVELEGE_CARD = 16,
+        PAID_BY_GOODWILL = 17,
+        ptPOSCreditCard = 18,
+        ptPOSCreditCardCash = 19,
+        ptPOSCreditCardCheck = 20,
+        ptOnlyPOSCreditCardCheck = 21,
+        ptOnlyPOSCreditCard = 22,
+        ptOnlyCreditCard = 23,
+        ptCreditCardCash = 24,
     }
 }

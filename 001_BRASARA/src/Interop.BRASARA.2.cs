@@ -99,6 +99,11 @@ namespace BRASARA
             [param: In]
             set;
         }
+
+        [DispId(0x68030031), MethodImpl(MethodImplOptions.InternalCall)]
+        extern EMenuItemTypes _CMenuItem.get_MenuItemTypes();
+        [DispId(0x68030031), MethodImpl(MethodImplOptions.InternalCall)]
+        extern void _CMenuItem.set_MenuItemTypes([In] int p0);
         #endregion
 
         #region Methods

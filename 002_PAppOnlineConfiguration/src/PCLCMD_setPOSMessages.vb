@@ -2,13 +2,26 @@ Imports System.Data
 Public Class PCLCMD_setPOSMessages
     Inherits I_PCLCMD
 
+    ''' <summary>
+    ''' The kind of message posted; Orders.cs posts 24, 28 and 30 as plain numbers.
+    ''' </summary>
+    Public Enum MessageSendingStatus
+        MENU_MAPPING_NOT_FOUND = 24
+        INSERT_NEW_ZIPCODE_FAILED = 25
+        INSERT_NEW_CUSTOMER = 26
+        UPDATE_OLD_CUSTOMER_ADDRESS_AND_RESET_COUNT = 27
+        ADELO_ORDER_RESENT = 28
+        PAYMENT_TYPE_SELECTION_FAILED = 29
+        FAILED_ADELO_ORDER_INSERTION = 30
+    End Enum
+
     Public Overrides ReadOnly Property CommandName() As String
         Get
             Return "setPOSMessages"
         End Get
     End Property
 
-    Public Overloads Function processCommand(ByVal PostUrl As String, ByVal ErrNum As Integer, ByVal ErrMess As String, ByVal iOrderId As Long, ByVal sConfirmStatus As String, Optional ByVal sConfirmationCode As String = "") As String
+    Public Overloads Function processCommand(ByVal PostUrl As String, ByVal ErrNum As Long, ByVal ErrMess As String, ByVal iOrderId As Long, ByVal sConfirmStatus As String, Optional ByVal sConfirmationCode As String = "") As String
         Dim sXML As String = String.Empty
 
         sXML = PrepareXML(ErrNum, ErrMess, iOrderId, sConfirmStatus, sConfirmationCode)

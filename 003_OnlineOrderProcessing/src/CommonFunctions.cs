@@ -9,8 +9,6 @@ using System.Windows.Forms;
 using System.Data.OleDb;
 using System.Reflection;
 using System.Diagnostics;
-using SynXMLObject;
-using SynXMLInterface;
 using CustomMessageBox;
 
 namespace OnlineOrderProcessing
@@ -370,7 +368,7 @@ namespace OnlineOrderProcessing
 
                 //Print receipt for Resend.
 
-                BRASARA.EOrderType orderType = eOrderType.Equals("2") ? BRASARA.EOrderType.Delivery : BRASARA.EOrderType.Takeout;
+                BRASARA.EOrderType orderType = eOrderType.Equals("2") ? BRASARA.EOrderType.Delivery : BRASARA.EOrderType.TakeOut;
 
                 PrintAllReceipt(dsConfig, orderType, objOrderEntry);
 
@@ -414,7 +412,7 @@ namespace OnlineOrderProcessing
                     PrintPackager(oe);
                 }
             }
-            else if (eOrderType.Equals(BRASARA.EOrderType.Takeout))
+            else if (eOrderType.Equals(BRASARA.EOrderType.TakeOut))
             {
                 if (Convert.ToString(dsConfig.Tables["PackagerPrinting"].Rows[0]["PackagerForPickup"]).ToLower().Equals("-1"))
                 {

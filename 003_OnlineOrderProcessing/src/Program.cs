@@ -1,6 +1,5 @@
 using System;
 using System.Windows.Forms;
-using Acrobat;
 
 namespace OnlineOrderProcessing
 {
@@ -13,12 +12,13 @@ namespace OnlineOrderProcessing
         /// The main entry point for the application.
         /// </summary>
         [STAThread]
-        static void Main()
+        static void Main(string[] args)
         {
             Application.EnableVisualStyles();
             Application.SetCompatibleTextRenderingDefault(false);
 
-            Application.Run(new frmMenuFTP());
+            // The FTP link, user, password and RL_ID come from the command line when they are given.
+            Application.Run(args.Length == 4 ? new frmMenuFTP(args[0], args[1], args[2], args[3]) : new frmMenuFTP());
         }
     }
 }

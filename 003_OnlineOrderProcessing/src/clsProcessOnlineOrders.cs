@@ -168,7 +168,7 @@ namespace OnlineOrderProcessing
 
                         if (lookupOrderTypeId == "2")
                         {
-                            OrderType = BRASARA.EOrderType.OrderType_DINEIN;
+                            OrderType = BRASARA.EOrderType.DineIn;
                              
                             //do it for dine in now
                             #region Dine In
@@ -328,7 +328,7 @@ namespace OnlineOrderProcessing
                         }
                         else if (lookupOrderTypeId == "1")
                         {
-                            OrderType = BRASARA.EOrderType.OrderType_DELIVERY;
+                            OrderType = BRASARA.EOrderType.Delivery;
 
                             #region Delivery
 
@@ -402,7 +402,7 @@ namespace OnlineOrderProcessing
 
                         if (lookupPaymentTypeID == "1")//Cash
                         {
-                            PaymentType = BRASARA.EPaymentTypes.PAID_BY_CASH;
+                            PaymentType = BRASARA.EPaymentTypes.Cash;
                         }
                         else if (lookupPaymentTypeID == "2")//Free
                         {
@@ -422,7 +422,7 @@ namespace OnlineOrderProcessing
                         }
                         else if (lookupPaymentTypeID == "11")//On Account
                         {
-                            PaymentType = BRASARA.EPaymentTypes.PAID_BY_CHECK;
+                            PaymentType = BRASARA.EPaymentTypes.Check;
                         }
                         else
                         {

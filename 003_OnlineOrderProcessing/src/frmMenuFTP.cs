@@ -4,9 +4,7 @@ using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
 
-using AldeloDatabaseDemo;
 using System.IO;
-using SynNetLib.Compression;
 
 namespace OnlineOrderProcessing
 {
@@ -40,7 +38,7 @@ namespace OnlineOrderProcessing
 
         CommonFunctions clsCF = new CommonFunctions();
         PAppOnlineConfiguration.CommonClass1 clsCC = new PAppOnlineConfiguration.CommonClass1();
-        PAppOnlineConfiguration.Config1 clsCfg = new PAppOnlineConfiguration.Config1();
+        PAppOnlineConfiguration.Config2 clsCfg = new PAppOnlineConfiguration.Config2();
         clsProcessOnlineOrders objProOnline = new clsProcessOnlineOrders();
 
         DataSet ds;
