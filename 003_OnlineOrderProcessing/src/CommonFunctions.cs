@@ -6,7 +6,7 @@ using System.Data;
 using System.Xml;
 using System.IO;
 using System.Windows.Forms;
-using System.Data.OleDb;
+using System.Data.Odbc;
 using System.Reflection;
 using System.Diagnostics;
 using CustomMessageBox;
@@ -76,8 +76,7 @@ namespace OnlineOrderProcessing
         {
             try
             {
-                Type objType = Type.GetTypeFromProgID(comProgID);
-                object objCOMObject = Activator.CreateInstance(objType);
+                object objCOMObject = Microsoft.VisualBasic.Interaction.CreateObject(comProgID);
                 return objCOMObject;
             }
             catch (Exception ex) { CommonFunctions cf = new CommonFunctions(); cf.WriteLog(ex); throw ex; }
@@ -90,9 +89,8 @@ namespace OnlineOrderProcessing
         {
             try
             {
-                Type objType = Type.GetTypeFromProgID(comProgID);
-                object objCOMObject = Activator.CreateInstance(objType);
-                object x = objType.InvokeMember(comMethodName, BindingFlags.InvokeMethod, null, objCOMObject, oParams);
+                object objCOMObject = Microsoft.VisualBasic.Interaction.CreateObject(comProgID);
+                object x = objCOMObject.GetType().InvokeMember(comMethodName, BindingFlags.InvokeMethod, null, objCOMObject, oParams);
                 return x;
             }
             catch (Exception ex)
@@ -149,7 +147,7 @@ namespace OnlineOrderProcessing
             }
         }
         /// <summary>
-        /// Runs against the local Jet mapping database, not the POS. The MDB files are moved into
+        /// Runs against the local mapping database (SQLite through ODBC), not the POS. The MDB files are moved into
         /// place first so the query reads the current copy.
         /// </summary>
         public DataSet dsQueryResultWithConStr(string DmlQry)
@@ -160,10 +158,9 @@ namespace OnlineOrderProcessing
                 DataSet ds = new DataSet();
                
                 string connectionstring=string.Empty;
-                connectionstring = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + clsCC.GetDataStartupPath() +
-                   "\\DATA\\OnlineOrderMappingDb.mdb";
+                connectionstring = "Driver={SQLite3};Database=" + Path.Combine(clsCC.GetDataStartupPath() + "DATA", "OnlineOrderMappingDb.mdb");
 
-                OleDbDataAdapter adap = new OleDbDataAdapter(DmlQry, connectionstring);
+                OdbcDataAdapter adap = new OdbcDataAdapter(DmlQry, connectionstring);
                 adap.Fill(ds);
 
                 connectionstring = string.Empty;
