@@ -657,9 +657,18 @@ namespace OnlineOrderProcessing
             System.IO.Stream ftpStream = null;
             try
             {
+                System.Net.FtpWebRequest reqFTP = (System.Net.FtpWebRequest)System.Net.FtpWebRequest.Create(new System.Uri(ftpLnks + dirName));
+                reqFTP.Method = System.Net.WebRequestMethods.Ftp.MakeDirectory;
+                reqFTP.UseBinary = true;
+                reqFTP.Credentials = new System.Net.NetworkCredential(ftpUName, ftpPwd);
+                response = (System.Net.FtpWebResponse)reqFTP.GetResponse();
+                ftpStream = response.GetResponseStream();
+                ftpStream.Close();
+                response.Close();
             }
             catch (Exception)
             {
+                // A folder that is already there ends here too.
                 if ((ftpStream != null))
                 {
                     ftpStream.Close();

@@ -354,6 +354,13 @@ namespace OnlineOrderProcessing
                     // folder holds only files made after this version bump.
                     clsCF.MoveFiles(clsCC.GetStartupPathForPosData() + "\\Menu_XML_File\\Current_Menu_XML", clsCC.GetStartupPathForPosData() + "\\Menu_XML_File\\Back_Up_Old_Menu_XML");
 
+                    // The menu file carries the client machine id, user id and password of the
+                    // Config2 settings, loaded from their own file.
+                    DataSet dsSettings = new DataSet();
+                    dsSettings.ReadXml(clsCC.GetDataStartupPath() + "Config2\\ConfigSettings.xml");
+                    PAppOnlineConfiguration.Config2.Fill(dsSettings);
+                    objmenu.CreateMenuXMLForMET(ref ds, menuversionUS.ToString(), PAppOnlineConfiguration.Config2.ClientMachineId, PAppOnlineConfiguration.Config2.UserId, PAppOnlineConfiguration.Config2.Password);
+
                     menuversionUS = 0;
                 }
             }
@@ -512,10 +519,9 @@ namespace OnlineOrderProcessing
 
                 FileInfo[] fList = dir.GetFiles("*.xml");
 
-                // fList[0] turns into its file name here, so the result reads as folder,
-                // backslash, name.
+                // The file's name alone follows, so the result reads as folder, backslash, name.
                 if (fList.Length > 0)
-                    lblFilePath.Text = SourcePath + @"\" + fList[0];
+                    lblFilePath.Text = SourcePath + @"\" + fList[0].Name;
             }
             catch (Exception ex)
             {
