@@ -38,20 +38,18 @@ Public Class CommonClass1
 
     Public Sub DecryptTable(ByRef ds As DataSet)
         Dim sKey As String = GetHardDiskSerialNo("C")
-        For Each dt As DataTable In ds.Tables
-            For Each dr As DataRow In dt.Rows
-                For Each dc As DataColumn In dt.Columns
-                    dr(dc) = CommonClass2.DecryptString128Bit(dr(dc).ToString(), sKey)
-                Next
-            Next
-        Next
+        ChangeEveryCell(ds, Function(sCell) CommonClass2.DecryptString128Bit(sCell, sKey))
     End Sub
 
     Public Sub EncryptTableForMenuXML(ByRef ds As DataSet, ByVal sKey As String)
+        ChangeEveryCell(ds, Function(sCell) CommonClass2.EncryptString128Bit(sCell, sKey))
+    End Sub
+
+    Private Shared Sub ChangeEveryCell(ByVal ds As DataSet, ByVal oChange As Func(Of String, String))
         For Each dt As DataTable In ds.Tables
             For Each dr As DataRow In dt.Rows
                 For Each dc As DataColumn In dt.Columns
-                    dr(dc) = CommonClass2.EncryptString128Bit(dr(dc).ToString(), sKey)
+                    dr(dc) = oChange(dr(dc).ToString())
                 Next
             Next
         Next
