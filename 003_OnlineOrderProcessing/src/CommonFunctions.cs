@@ -147,8 +147,8 @@ namespace OnlineOrderProcessing
             }
         }
         /// <summary>
-        /// Runs against the local mapping database (SQLite through ODBC), not the POS. The MDB files are moved into
-        /// place first so the query reads the current copy.
+        /// Runs against the local mapping database (SQLite through ODBC), not the POS. The MDB
+        /// files are moved into place first so the query reads the current copy.
         /// </summary>
         public DataSet dsQueryResultWithConStr(string DmlQry)
         {
