@@ -563,9 +563,9 @@ Public Class Config2
 
 
     ''' <summary>
-    ''' Loads settings from the first row of the first table. With no tables or no rows, it returns
-    ''' without changing anything. Every encrypted column must be present or the indexer throws. The
-    ''' layout columns are optional and keep their current values when missing.
+    ''' Loads settings from the first row of the first table. With no tables, no rows or no disk
+    ''' serial, it returns without changing anything. Every encrypted column must be present or the
+    ''' indexer throws. The layout columns are optional and keep their current values when missing.
     ''' </summary>
     Public Shared Sub Fill(ByVal xdsConfigSettings As DataSet)
 
@@ -582,6 +582,7 @@ Public Class Config2
 
                 If sDiskSerialNo = Nothing Then
                     CommonClass2.UpdateErrorLog("Failed to get Machine Id: Fill Config2")
+                    Exit Sub
                 End If
 
 

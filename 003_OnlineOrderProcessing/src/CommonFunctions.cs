@@ -23,7 +23,7 @@ namespace OnlineOrderProcessing
         /// Static, so every instance sees the last order id set by PrintOrderForResend.
         /// </summary>
         private static string m_POSOrderId;
-        ASCIIEncoding enc;
+        UTF8Encoding enc;
         public static string POSOrderId
         {
             get { return CommonFunctions.m_POSOrderId; }
@@ -44,9 +44,8 @@ namespace OnlineOrderProcessing
         {
             try
             {
-                // ASCII encoding turns every non-ASCII character into '?' before parsing, so
-                // accented names come back altered.
-                enc = new ASCIIEncoding();
+                // UTF-8 keeps accented names as the POS sent them.
+                enc = new UTF8Encoding();
 
                 MemoryStream strm = new MemoryStream(enc.GetBytes(strXML));
                 DataSet ds = new DataSet();
@@ -474,38 +473,37 @@ namespace OnlineOrderProcessing
             string strAllowedLText = @".!@$%^&*(){}\[]_+<>?/""~`-=:;',";
             string strDone = "";
 
-            // The loop stops only after strDone grows past sLen, so the result can hold sLen + 1
-            // characters. For example, sLen 28 gives up to 29.
+            // The loop stops once strDone holds sLen characters, so sLen 28 gives up to 28.
             if (fType == 1)
-                for (int i = 0; i < inString.Length && strDone.Length <= sLen; i++)
+                for (int i = 0; i < inString.Length && strDone.Length < sLen; i++)
                 {
                     if (strAllowedNumLText.IndexOf(inString[i]) < 0)
                         strDone = strDone + inString[i];
                 }
 
             else if (fType == 2)
-                for (int i = 0; i < inString.Length && strDone.Length <= sLen; i++)
+                for (int i = 0; i < inString.Length && strDone.Length < sLen; i++)
                 {
                     if (strAllowedNumPText.IndexOf(inString[i]) < 0)
                         strDone = strDone + inString[i];
                 }
 
             else if (fType == 3)
-                for (int i = 0; i < inString.Length && strDone.Length <= sLen; i++)
+                for (int i = 0; i < inString.Length && strDone.Length < sLen; i++)
                 {
                     if (strAllowedPText.IndexOf(inString[i]) < 0)
                         strDone = strDone + inString[i];
                 }
 
             else if (fType == 4)
-                for (int i = 0; i < inString.Length && strDone.Length <= sLen; i++)
+                for (int i = 0; i < inString.Length && strDone.Length < sLen; i++)
                 {
                     if (strAllowedLText.IndexOf(inString[i]) < 0)
                         strDone = strDone + inString[i];
                 }
                 //No filtration
             else
-                for (int i = 0; i < inString.Length && strDone.Length <= sLen; i++)
+                for (int i = 0; i < inString.Length && strDone.Length < sLen; i++)
                 {
                     strDone = strDone + inString[i];
                 }
@@ -559,14 +557,14 @@ namespace OnlineOrderProcessing
         }
         /// <summary>
         /// Widens the POS ShortNote column to 255 characters. InsertQuery returns errors rather
-        /// than throwing, so the catch here only sees failures raised outside that call.
+        /// than throwing, so a returned exception gives false, as the catch here does.
         /// </summary>
         public bool UpdateSize()
         {
             try
             {
                 object s = InsertQuery("ALTER TABLE OrderTransactions ALTER COLUMN ShortNote TEXT(255)");
-                return true;
+                return !(s is Exception);
             }
             catch (Exception ex) { WriteLog(ex); return false; }
         }

@@ -53,7 +53,7 @@ namespace OnlineOrderProcessing
                 if (!string.IsNullOrEmpty(stResXML))
                 {
                     DataSet dsMappingXML = new DataSet("MappingXML");
-                    ASCIIEncoding encode = new ASCIIEncoding();
+                    UTF8Encoding encode = new UTF8Encoding();
                     MemoryStream xmlReadStream1 = new MemoryStream(encode.GetBytes(stResXML));
                     dsMappingXML.ReadXml(xmlReadStream1);
 

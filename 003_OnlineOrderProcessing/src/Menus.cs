@@ -722,6 +722,8 @@ namespace OnlineOrderProcessing
                 // throws, and the catch below returns null.
                 result.Remove(result.ToString().LastIndexOf('\n'), 1);
 
+                reader.Close();
+                response.Close();
                 return result.ToString().Split('\n');
             }
             catch (System.Exception)
@@ -777,8 +779,8 @@ namespace OnlineOrderProcessing
         #region Un-Zip File
         public string UnZip(string FilePath, string DestinationPath)
         {
-            // Only ZipForge archiver errors are logged and swallowed; any other exception reaches
-            // the caller. The method returns "" whether or not extraction succeeded.
+            // ZipForge archiver errors are logged and rethrown, like any other exception; the
+            // method returns "" only when extraction succeeded.
             ComponentAce.Compression.ZipForge.ZipForge czip = new ComponentAce.Compression.ZipForge.ZipForge();
             try
             {
@@ -797,6 +799,7 @@ namespace OnlineOrderProcessing
             catch (ComponentAce.Compression.Archiver.ArchiverException ex)
             {
                 clsCF.WriteLog(ex);
+                throw ex;
             }
             return "";
         }

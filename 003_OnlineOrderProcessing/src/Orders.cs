@@ -28,6 +28,7 @@ namespace OnlineOrderProcessing
             Int16 newCustID, BRASARA.EOrderType eOrderType, BRASARA.EPaymentTypes ePayType,
             DataSet dsOrderDetails, DataSet dsConfig, DataSet dsMappingXML, string AutoConfirm, string SplInstrIncreased)
         {
+            bool isSilent = false;
             try
             {
                 #region Local Variables
@@ -174,9 +175,8 @@ namespace OnlineOrderProcessing
                 if (ds.Tables["Order"].Columns.Contains("RestSrvcFee"))
                 {
                     srvcFee = float.Parse(ds.Tables["Order"].Rows[0]["RestSrvcFee"].ToString());
-                    // Both the service fee and the surcharge read RestSrvcFee, so NewOrder gets
-                    // the same amount for both.
-                    surChgFee = float.Parse(ds.Tables["Order"].Rows[0]["RestSrvcFee"].ToString());
+                    // The surcharge is read from SurChgAmt, and is 0 when the order has none.
+                    surChgFee = ds.Tables["Order"].Columns.Contains("SurChgAmt") ? float.Parse(ds.Tables["Order"].Rows[0]["SurChgAmt"].ToString()) : 0;
                 }
                 else
                 {
@@ -264,9 +264,9 @@ namespace OnlineOrderProcessing
                 #endregion
 
                 // The POS is kept silent while items, notes and modifiers are added. The finally
-                // block does not turn it back on, so an exception in the item loop leaves it
-                // silent.
+                // block turns it back on when an exception ends the item loop.
                 clsCF.MakeApplicationSilent(true);
+                isSilent = true;
 
                 #region Increment MenuItems and MenuAddOnOptions
 
@@ -354,7 +354,9 @@ namespace OnlineOrderProcessing
                             object Call_UpdateGuestReceipt = oe.GetType().InvokeMember("UpdateGuestReceipt", BindingFlags.InvokeMethod, null, oe, params_UpdateGuestReceipt);
                         }
 
-                        if (dsOrderDetails.Tables.Contains("MenuAddOnOption"))
+                        // A failed increment adds no modifiers, since the last transaction is
+                        // then the previous item's.
+                        if (bool.Parse(Call_MenuItemIncrement.ToString()) && dsOrderDetails.Tables.Contains("MenuAddOnOption"))
                         {
                             dtFilter = dsOrderDetails.Tables["MenuAddOnOption"].Copy();
                             // Modifiers are picked by OrderItemId, so each one lands on the
@@ -464,6 +466,7 @@ namespace OnlineOrderProcessing
                 }
 
                 clsCF.MakeApplicationSilent(false);
+                isSilent = false;
                 #endregion Increment Done
 
                 #region Decrement Discount and Coupon Amount
@@ -487,8 +490,8 @@ namespace OnlineOrderProcessing
                 bool displayPayment = false;
 
                 Object[] params_SaveOrder = new object[] { "false", displayPayment };
-                // Only a successful save goes on to recall, print and report. A failed save skips
-                // the block and falls through to the "Success" return below.
+                // Only a successful save goes on to recall, print and report. A failed save is
+                // reported to the online service below and returns "Failed".
                 object Call_SaveOrder = oe.GetType().InvokeMember("SaveOrder", BindingFlags.InvokeMethod, null, oe, params_SaveOrder);
 
                 if (bool.Parse(Call_SaveOrder.ToString()) == true)
@@ -547,6 +550,11 @@ namespace OnlineOrderProcessing
                     finalMess = "Success";
                     return finalMess;
                 }
+
+                NotifyMess = "POS Message : Order could not be saved for Online Order Id : " + long.Parse(dsOrderDetails.Tables["Order"].Rows[0]["OrderId"].ToString()) + " Because The POS Did Not Save It.";
+                objPCL.processCommand(PostUrl, 30,
+                  NotifyMess, long.Parse(dsOrderDetails.Tables["Order"].Rows[0]["OrderId"].ToString()), "Failed", "");
+                clsCF.WriteLog(NotifyMess);
             }
             catch (Exception e) // a system error 
             {
@@ -578,8 +586,10 @@ namespace OnlineOrderProcessing
             finally
             {
                 objPCL = null;
+                if (isSilent)
+                    clsCF.MakeApplicationSilent(false);
             }
-            return "Success";
+            return "Failed";
         }
         /// <summary>
         /// Adds a zero-quantity, zero-price line for the given item and puts the instruction text
@@ -936,6 +946,12 @@ namespace OnlineOrderProcessing
                                     dr["MenuAddOnOptionId"] = tempModifierId;
                                     strError = "";
                                 }
+                                else
+                                {
+                                    // Without a mapping type the add-on would keep its online ID.
+                                    strError = "POS Message : Order could not be saved for Online Order Id : " + long.Parse(dsOrderDetails.Tables["Order"].Rows[0]["OrderId"].ToString()) + " Because POS ModifierId could not be found for selraRo MenuAddOnOptionId : " + dr["MenuAddOnOptionId"].ToString() + " In Mapping Table.";
+                                    return strError;
+                                }
                             }
                         }
                         else
@@ -1002,13 +1018,14 @@ namespace OnlineOrderProcessing
         {
             string modifierId = string.Empty;
             string label = string.Empty;
+            string itemId = string.Empty;
 
             if (dsOrderDetails.Tables.Contains("MenuAddOnOption"))
             {
                 if (dsOrderDetails.Tables["MenuAddOnOption"].Columns.Contains("Label"))
                 {
                     DataTable tempDt1;
-                    DataView tempDv1 = new DataView(dsOrderDetails.Tables["MenuAddOnOption"].Copy(), null, "Label", DataViewRowState.CurrentRows);
+                    DataView tempDv1 = new DataView(dsOrderDetails.Tables["MenuAddOnOption"].Copy(), null, "Label, OrderItemId", DataViewRowState.CurrentRows);
                     tempDt1 = new DataTable();
                     tempDt1 = tempDv1.ToTable();
 
@@ -1023,21 +1040,24 @@ namespace OnlineOrderProcessing
                     {
                         if (!string.IsNullOrEmpty(Convert.ToString(dt.Rows[i]["Label"])))
                         {
-                            // label holds the last label that got a header. A run of rows with the
-                            // same label gets only one header row, the one at its start, and it
-                            // carries that run's OrderItemId.
-                            if (!label.Equals(dt.Rows[i]["Label"]))
+                            // label and itemId hold the last label and item that got a header. A
+                            // run of rows with the same label and item gets only one header row,
+                            // the one at its start, and it carries that run's OrderItemId.
+                            if (!label.Equals(dt.Rows[i]["Label"]) || !itemId.Equals(dt.Rows[i]["OrderItemId"]))
                             {
                                 label = Convert.ToString(dt.Rows[i]["Label"]);
+                                itemId = Convert.ToString(dt.Rows[i]["OrderItemId"]);
 
-                                // A label with none of the three words keeps the modifierId from
-                                // the previous header. On the first label it stays empty.
+                                // A label with none of the three words gets an empty header,
+                                // which the item loop skips.
                                 if (Convert.ToString(dt.Rows[i]["Label"]).ToLower().Contains("full"))
                                     modifierId = Convert.ToString(dsConfig.Tables["ModifierSettings"].Rows[0]["EntirePizzaModId"]);
                                 else if (Convert.ToString(dt.Rows[i]["Label"]).ToLower().Contains("right half"))
                                     modifierId = Convert.ToString(dsConfig.Tables["ModifierSettings"].Rows[0]["SecondHalfModId"]);
                                 else if (Convert.ToString(dt.Rows[i]["Label"]).ToLower().Contains("left half"))
                                     modifierId = Convert.ToString(dsConfig.Tables["ModifierSettings"].Rows[0]["FirstHalfModId"]);
+                                else
+                                    modifierId = string.Empty;
 
                                 DataRow newdr = dt.NewRow();
                                 newdr["MenuAddOnOptionId"] = modifierId;
@@ -1059,7 +1079,7 @@ namespace OnlineOrderProcessing
                     if (dsOrderDetails.Tables["MenuAddOnOption"].Columns.Contains("Label1"))
                     {
                         DataTable tempDt1;
-                        DataView tempDv1 = new DataView(dsOrderDetails.Tables["MenuAddOnOption"].Copy(), null, "Label1", DataViewRowState.CurrentRows);
+                        DataView tempDv1 = new DataView(dsOrderDetails.Tables["MenuAddOnOption"].Copy(), null, "Label1, OrderItemId", DataViewRowState.CurrentRows);
                         tempDt1 = new DataTable();
                         tempDt1 = tempDv1.ToTable();
                         label = string.Empty;
@@ -1078,9 +1098,10 @@ namespace OnlineOrderProcessing
                             // elsewhere.
                             if (!string.IsNullOrEmpty(Convert.ToString(dt.Rows[i]["Label1"])) && HasPizzaModifiers(dt.Rows[i]["Label1"].ToString()))
                             {
-                                if (!label.Equals(dt.Rows[i]["Label1"]))
+                                if (!label.Equals(dt.Rows[i]["Label1"]) || !itemId.Equals(dt.Rows[i]["OrderItemId"]))
                                 {
                                     label = Convert.ToString(dt.Rows[i]["Label1"]);
+                                    itemId = Convert.ToString(dt.Rows[i]["OrderItemId"]);
                                     if (Convert.ToString(dt.Rows[i]["Label1"]).ToLower().Contains("full"))
                                         modifierId = Convert.ToString(dsConfig.Tables["ModifierSettings"].Rows[0]["EntirePizzaModId"]);
                                     else if (Convert.ToString(dt.Rows[i]["Label1"]).ToLower().Contains("right"))
@@ -1110,7 +1131,7 @@ namespace OnlineOrderProcessing
                     if (dsOrderDetails.Tables["MenuAddOnOption"].Columns.Contains("Label2"))
                     {
                         DataTable tempDt1;
-                        DataView tempDv1 = new DataView(dsOrderDetails.Tables["MenuAddOnOption"].Copy(), null, "Label2", DataViewRowState.CurrentRows);
+                        DataView tempDv1 = new DataView(dsOrderDetails.Tables["MenuAddOnOption"].Copy(), null, "Label2, OrderItemId", DataViewRowState.CurrentRows);
                         tempDt1 = new DataTable();
                         tempDt1 = tempDv1.ToTable();
                         label = string.Empty;
@@ -1131,9 +1152,10 @@ namespace OnlineOrderProcessing
                             {
                                 if (!string.IsNullOrEmpty(Convert.ToString(dt.Rows[i]["Label2"])) && HasPizzaModifiers(dt.Rows[i]["Label2"].ToString()))
                                 {
-                                    if (!label.Equals(dt.Rows[i]["Label2"]))
+                                    if (!label.Equals(dt.Rows[i]["Label2"]) || !itemId.Equals(dt.Rows[i]["OrderItemId"]))
                                     {
                                         label = Convert.ToString(dt.Rows[i]["Label2"]);
+                                        itemId = Convert.ToString(dt.Rows[i]["OrderItemId"]);
                                         if (Convert.ToString(dt.Rows[i]["Label2"]).ToLower().Contains("full"))
                                             modifierId = Convert.ToString(dsConfig.Tables["ModifierSettings"].Rows[0]["EntirePizzaModId"]);
                                         else if (Convert.ToString(dt.Rows[i]["Label2"]).ToLower().Contains("right"))

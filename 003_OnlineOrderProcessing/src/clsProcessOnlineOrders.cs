@@ -18,7 +18,7 @@ namespace OnlineOrderProcessing
         DataSet dsSave;
         DataSet dsConfiguration;
         DataSet dsConfig;
-        System.Text.ASCIIEncoding enc;
+        System.Text.UTF8Encoding enc;
         Int16 newCustID;
         string decryptKey;
 
@@ -68,10 +68,9 @@ namespace OnlineOrderProcessing
                         return message;
                     }
 
-                    enc = new System.Text.ASCIIEncoding();
+                    enc = new System.Text.UTF8Encoding();
 
-                    // The XML is encoded as ASCII before parsing. Characters outside ASCII become
-                    // '?' in the parsed order.
+                    // The XML is encoded as UTF-8 before parsing, so accented letters stay as sent.
                     MemoryStream stream = new MemoryStream(enc.GetBytes(strXML));
 
                     ds.ReadXml(stream);
@@ -470,8 +469,7 @@ namespace OnlineOrderProcessing
 
         /// <summary>
         /// Loads the settings XML and decrypts every value. It returns null, with message set, when
-        /// the disk serial cannot be read. If reading throws, the exception is only logged and the
-        /// partly loaded set is returned.
+        /// the disk serial cannot be read, or when reading throws, which is also logged.
         /// </summary>
         public DataSet dsOnlineConfig(ref string message)
         {
@@ -525,6 +523,8 @@ namespace OnlineOrderProcessing
             catch (Exception ex)
             {
                 clsCF.WriteLog(ex);
+                message = "Config Settings Not Found. Please FTP the Menu Details First.";
+                return null;
             }
 
             return dsConfig;
@@ -629,7 +629,7 @@ namespace OnlineOrderProcessing
                     tw1.Close();
                 }
 
-                // Appends in ASCII, matching the encoding used for the order XML.
+                // Appends in ASCII.
                 StreamWriter sw = new StreamWriter(clsCC.GetStartupPathForPosData() + "\\LogFile\\LogFile.txt", true, System.Text.Encoding.ASCII);
                 sw.WriteLine("Windows Service Started On : " + DateTime.Now);
                 sw.Close();

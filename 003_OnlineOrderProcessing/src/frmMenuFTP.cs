@@ -289,13 +289,14 @@ namespace OnlineOrderProcessing
                 lblStatus.BackColor = Color.Silver;
                 lblStatus1.BackColor = Color.Silver;
 
-                // Only when the settings file is absent are the CONFIG, DATA and ORDER folders
-                // created; each helper logs its own failure instead of throwing.
+                // Only when the settings file is absent are the CONFIG, DATA, ORDER and LogFile
+                // folders created; each helper logs its own failure instead of throwing.
                 if (!File.Exists(clsCC.GetDataStartupPath() + "\\CONFIG\\POSConfigSettings.xml"))
                 {
                     CreateFolderForConfigSettings();
                     CreateDataDirectory();
                     CreateDirectoryForOrders();
+                    objProOnline.CreateLogFileFolder();
 
                     DataSet temp = new DataSet();
                 }
@@ -333,7 +334,7 @@ namespace OnlineOrderProcessing
 
                     // Parsed as long from row 0 of the MenuXmlVersionNumber table; a missing
                     // table, an empty table or a non-numeric value throws here, before anything is
-                    // written, and the handler below rethrows it.
+                    // written, and the handler below turns the label red.
                     long menuversionUS = long.Parse(dsConfig.Tables["MenuXmlVersionNumber"].Rows[0]["MenuXmlVersion"].ToString());
 
                     // Each click raises the version by exactly one, so a saved value of 41 is
@@ -375,9 +376,6 @@ namespace OnlineOrderProcessing
                 lblStatus.ForeColor = Color.White;
                 lblStatus.Text = "Menu XML Creation Failed. Watch the Log file for details.";
                 clsCF.WriteLog(ex);
-                // Rethrowing with "throw ex" resets the stack trace; the log entry above keeps the
-                // original one.
-                throw ex;
             }
             finally
             {

@@ -45,6 +45,7 @@ namespace OnlineOrderProcessing.Tests
             {
                 new clsProcessOnlineOrders().CreateMenuXMLFolderStructure();
                 File.WriteAllText(Path.Combine(MenuFolder(station, "Current_Menu_XML"), "MENU_12_01012026_V0.xml"), "<AM />");
+                station.Pos("UPDATE MENUITEMS SET MENUITEMTEXT = 'Crème Burger' WHERE MENUITEMID = 1");
 
                 frmMenuFTP form = new frmMenuFTP();
                 form.Show();
@@ -64,7 +65,7 @@ namespace OnlineOrderProcessing.Tests
                 Assert.Equal("Burgers", cell("MG", 0, "MGT"));
                 Assert.Equal("1111100", cell("MG", 0, "AOD"));
                 Assert.Equal("1111111", cell("MG", 1, "AOD"));
-                Assert.Equal("Burger", cell("MI", 0, "MIT"));
+                Assert.Equal("Crème Burger", cell("MI", 0, "MIT"));
                 Assert.Equal("8.5", cell("MI", 0, "DUP"));
                 Assert.Equal(new[] { "Cheese", "Bacon", "Pepperoni" }, Enumerable.Range(0, 3).Select(r => cell("MM", r, "MMT")));
                 Assert.Equal(4, menu.Tables["PM"].Rows.Count);
@@ -82,9 +83,10 @@ namespace OnlineOrderProcessing.Tests
         {
             using (Station station = new Station(withSettings: false))
             {
+                Directory.Delete(Path.Combine(station.Home, "LogFile"), true);
                 frmMenuFTP form = new frmMenuFTP();
                 form.Show();
-                Assert.ThrowsAny<Exception>(() => Control<Button>(form, "btnCreateMenuxml").PerformClick());
+                Control<Button>(form, "btnCreateMenuxml").PerformClick();
                 Label status = Control<Label>(form, "lblStatus");
                 Assert.Equal("Menu XML Creation Failed. Watch the Log file for details.", status.Text);
                 Assert.Equal(Color.Red, status.BackColor);

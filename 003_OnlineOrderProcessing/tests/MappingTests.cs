@@ -14,7 +14,7 @@ namespace OnlineOrderProcessing.Tests
         {
             using (Station station = new Station())
             {
-                File.Copy(Station.Data("mapping.reply.xml"), Path.Combine(station.ServiceFolder, "mapping.reply.xml"));
+                File.WriteAllText(Path.Combine(station.ServiceFolder, "mapping.reply.xml"), File.ReadAllText(Station.Data("mapping.reply.xml")).Replace("<IM_ENTITY_NAME>Burger", "<IM_ENTITY_NAME>Bürger"));
                 new clsProcessOnlineOrders().CreateMappingXMLFolderStructure();
                 string file = Path.Combine(station.Home, "Mapping_XML_File", "Current_Mapping_XML", "MappingXML.xml");
 
@@ -29,7 +29,7 @@ namespace OnlineOrderProcessing.Tests
                 new CommonClass1().DecryptTable(ref mapping);
                 Assert.Equal(new[] { "IMEntityMapping", "POSEntityMapping", "POSMapping" }, mapping.Tables.Cast<DataTable>().Select(t => t.TableName));
                 Assert.Equal("3", mapping.Tables["POSMapping"].Rows[0]["VERSION"]);
-                Assert.Equal("Burger", mapping.Tables["IMEntityMapping"].Rows[0]["IM_ENTITY_NAME"]);
+                Assert.Equal("Bürger", mapping.Tables["IMEntityMapping"].Rows[0]["IM_ENTITY_NAME"]);
 
                 Assert.Equal("NOCHANGE", new MappingXML().GetMappingXML(station.ServiceUrl + "mapping"));
                 Assert.Equal("3", XDocument.Parse(station.Posted().Last()).Root.Element("POSMapping").Element("VERSION").Value);

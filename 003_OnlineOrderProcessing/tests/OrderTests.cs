@@ -104,6 +104,36 @@ namespace OnlineOrderProcessing.Tests
         }
 
         [Fact]
+        public void NameFeesAndPizzaSidesReachThePosAsSent()
+        {
+            using (Station station = new Station())
+            {
+                FetchMapping(station);
+                DataSet config = new DataSet();
+                config.ReadXml(Station.Data("POSConfigSettings.plain.xml"));
+                config.Tables["ModifierSettings"].Rows[0]["EntirePizzaModId"] = "6";
+                new PAppOnlineConfiguration.CommonClass1().EncryptTable(ref config);
+                config.WriteXml(Path.Combine(station.Home, "CONFIG", "POSConfigSettings.xml"));
+                XDocument order = XDocument.Parse(Order("2"));
+                XElement header = order.Root.Element("Order");
+                header.Element("DeliveryName").Value = "Zoë Müller";
+                header.Element("DeliveryTelephone").Value = "555-123-4567-89012";
+                header.Add(new XElement("RestSrvcFee", "1.00"), new XElement("SurChgAmt", "0.50"));
+                foreach (XElement addOn in order.Root.Elements("MenuAddOnOption"))
+                    addOn.Add(new XElement("Label", "Full"));
+
+                Assert.Equal("Success", new clsProcessOnlineOrders().processCommand(order.ToString(), station.ServiceUrl + "orders", "TRUE", "no"));
+
+                DataRow customer = station.Pos("SELECT * FROM CustomerFiles").Rows.Cast<DataRow>().Single();
+                Assert.Equal("Zoë Müller|55512345678901", customer["CustomerName"] + "|" + customer["PhoneNumber"]);
+                DataRow fees = station.Pos("SELECT ServiceCharge, Surcharge FROM OrderHeaders").Rows[0];
+                Assert.Equal("1|0.5", fees["ServiceCharge"] + "|" + fees["Surcharge"]);
+                Assert.Equal(new[] { "1:6", "1:1", "2:6", "2:3" }, station.Pos("SELECT TransactionIndex, MenuModifierID FROM OrderTransactionModifiers ORDER BY rowid")
+                    .Rows.Cast<DataRow>().Select(r => r[0] + ":" + r[1]));
+            }
+        }
+
+        [Fact]
         public void OrdersThatCannotBeEnteredFailAndTellTheService()
         {
             using (Station station = new Station())
@@ -123,6 +153,10 @@ namespace OnlineOrderProcessing.Tests
                 Assert.Equal("Failed", new clsProcessOnlineOrders().processCommand(Order("2", firstItem: "999"), url, "TRUE", "no"));
                 Assert.Equal("24", LastPosted(station).Element("Error").Element("ErrorNumber").Value);
                 Assert.Contains("MenuItemID : 999 In Mapping Table", LastPosted(station).Element("Error").Element("ErrorDescription").Value);
+
+                station.Pos("DROP TABLE OrderTransactionModifiers");
+                Assert.Equal("Failed", new clsProcessOnlineOrders().processCommand(Order("2"), url, "TRUE", "no"));
+                Assert.Equal("30", LastPosted(station).Element("Error").Element("ErrorNumber").Value);
 
                 Assert.Equal("Failed", LastPosted(station).Element("Data").Element("ConfirmStatus").Value);
                 Assert.Equal(0, station.Pos("SELECT * FROM OrderHeaders").Rows.Count);

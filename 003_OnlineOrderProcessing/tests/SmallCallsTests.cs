@@ -52,7 +52,6 @@ namespace OnlineOrderProcessing.Tests
                 Assert.False(CAPIMethods.Silent);
 
                 Assert.True(functions.UpdateSize());
-                Assert.IsAssignableFrom<Exception>(functions.InsertQuery("ALTER TABLE OrderTransactions ALTER COLUMN ShortNote TEXT(255)"));
 
                 Assert.True(functions.IsProcessRunning(Process.GetCurrentProcess().ProcessName));
                 Assert.False(functions.IsProcessRunning("no-such-process-here"));

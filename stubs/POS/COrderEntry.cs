@@ -97,36 +97,46 @@ namespace PosStandIn
         public void SetCashDiscountAmount(decimal amount, int lEmployeeID) { cashDiscount += (double)amount; }
 
         /// <summary>
-        /// Stores the order, as a new one or over its earlier copy, and keeps its id.
+        /// Stores the order, as a new one or over its earlier copy, and keeps its id; false, with
+        /// nothing stored, when the database refuses it.
         /// </summary>
         public bool SaveOrder(object bPrint, bool bDisplayPayment)
         {
-            using (SqliteConnection connection = PosDatabase.Open())
-            using (SqliteTransaction sqlTransaction = connection.BeginTransaction())
+            int previousId = orderId;
+            try
             {
-                object[] header = { orderType, employeeId, customerId, customerName, orderStatus, orderDateTime, holdOrderInfo,
-                    serviceCharge, surcharge, cashGratuity, cashDiscount, orderId };
-                if (orderId == 0)
+                using (SqliteConnection connection = PosDatabase.Open())
+                using (SqliteTransaction sqlTransaction = connection.BeginTransaction())
                 {
-                    PosDatabase.Execute(connection, "INSERT INTO OrderHeaders (OrderType, EmployeeID, CustomerID, SpecificCustomerName, OrderStatus, OrderDateTime, HoldOrderInfo, ServiceCharge, Surcharge, CashGratuity, CashDiscount) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10)", header);
-                    orderId = Convert.ToInt32(PosDatabase.Query(connection, "SELECT last_insert_rowid()").Rows[0][0]);
+                    object[] header = { orderType, employeeId, customerId, customerName, orderStatus, orderDateTime, holdOrderInfo,
+                        serviceCharge, surcharge, cashGratuity, cashDiscount, orderId };
+                    if (orderId == 0)
+                    {
+                        PosDatabase.Execute(connection, "INSERT INTO OrderHeaders (OrderType, EmployeeID, CustomerID, SpecificCustomerName, OrderStatus, OrderDateTime, HoldOrderInfo, ServiceCharge, Surcharge, CashGratuity, CashDiscount) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10)", header);
+                        orderId = Convert.ToInt32(PosDatabase.Query(connection, "SELECT last_insert_rowid()").Rows[0][0]);
+                    }
+                    else
+                    {
+                        PosDatabase.Execute(connection, "UPDATE OrderHeaders SET OrderType = @p0, EmployeeID = @p1, CustomerID = @p2, SpecificCustomerName = @p3, OrderStatus = @p4, OrderDateTime = @p5, HoldOrderInfo = @p6, ServiceCharge = @p7, Surcharge = @p8, CashGratuity = @p9, CashDiscount = @p10 WHERE OrderID = @p11", header);
+                        PosDatabase.Execute(connection, "DELETE FROM OrderTransactions WHERE OrderID = @p0", orderId);
+                        PosDatabase.Execute(connection, "DELETE FROM OrderTransactionModifiers WHERE OrderID = @p0", orderId);
+                    }
+                    for (int i = 0; i < transactions.Count; i++)
+                    {
+                        Transaction t = transactions[i];
+                        PosDatabase.Execute(connection, "INSERT INTO OrderTransactions (OrderID, TransactionIndex, MenuItemID, Quantity, UnitPrice, ShortNote) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                            orderId, i + 1, t.MenuItemId, t.Quantity, t.UnitPrice, t.ShortNote);
+                        foreach (KeyValuePair<int, double> modifier in t.Modifiers)
+                            PosDatabase.Execute(connection, "INSERT INTO OrderTransactionModifiers (OrderID, TransactionIndex, MenuModifierID, ModifierAmount) VALUES (@p0, @p1, @p2, @p3)",
+                                orderId, i + 1, modifier.Key, modifier.Value);
+                    }
+                    sqlTransaction.Commit();
                 }
-                else
-                {
-                    PosDatabase.Execute(connection, "UPDATE OrderHeaders SET OrderType = @p0, EmployeeID = @p1, CustomerID = @p2, SpecificCustomerName = @p3, OrderStatus = @p4, OrderDateTime = @p5, HoldOrderInfo = @p6, ServiceCharge = @p7, Surcharge = @p8, CashGratuity = @p9, CashDiscount = @p10 WHERE OrderID = @p11", header);
-                    PosDatabase.Execute(connection, "DELETE FROM OrderTransactions WHERE OrderID = @p0", orderId);
-                    PosDatabase.Execute(connection, "DELETE FROM OrderTransactionModifiers WHERE OrderID = @p0", orderId);
-                }
-                for (int i = 0; i < transactions.Count; i++)
-                {
-                    Transaction t = transactions[i];
-                    PosDatabase.Execute(connection, "INSERT INTO OrderTransactions (OrderID, TransactionIndex, MenuItemID, Quantity, UnitPrice, ShortNote) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
-                        orderId, i + 1, t.MenuItemId, t.Quantity, t.UnitPrice, t.ShortNote);
-                    foreach (KeyValuePair<int, double> modifier in t.Modifiers)
-                        PosDatabase.Execute(connection, "INSERT INTO OrderTransactionModifiers (OrderID, TransactionIndex, MenuModifierID, ModifierAmount) VALUES (@p0, @p1, @p2, @p3)",
-                            orderId, i + 1, modifier.Key, modifier.Value);
-                }
-                sqlTransaction.Commit();
+            }
+            catch (SqliteException)
+            {
+                orderId = previousId;
+                return false;
             }
             return true;
         }

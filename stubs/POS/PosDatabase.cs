@@ -11,6 +11,7 @@ namespace PosStandIn
     internal static class PosDatabase
     {
         private static readonly Regex SelectTop = new Regex(@"^\s*SELECT\s+TOP\s+(\d+)\s", RegexOptions.IgnoreCase);
+        private static readonly Regex AlterColumn = new Regex(@"^\s*ALTER\s+TABLE\s+(\w+)\s+ALTER\s+COLUMN\s+(\w+)\s", RegexOptions.IgnoreCase);
 
         /// <summary>
         /// A missing database file means the POS is not there: opening it fails.
@@ -25,10 +26,14 @@ namespace PosStandIn
         }
 
         /// <summary>
-        /// The POS's SQL dialect takes "SELECT TOP n"; SQLite takes "LIMIT n".
+        /// The POS's SQL dialect takes "SELECT TOP n"; SQLite takes "LIMIT n". SQLite has no column
+        /// sizes, so "ALTER TABLE t ALTER COLUMN c type" only checks that the column is there.
         /// </summary>
         public static string Translate(string sql)
         {
+            Match alter = AlterColumn.Match(sql);
+            if (alter.Success)
+                return "SELECT " + alter.Groups[2].Value + " FROM " + alter.Groups[1].Value + " LIMIT 0";
             Match top = SelectTop.Match(sql);
             return top.Success ? "SELECT " + sql.Substring(top.Length) + " LIMIT " + top.Groups[1].Value : sql;
         }
