@@ -5,7 +5,7 @@ namespace BRASARA
 {
   /// <summary>
   /// Coclass-backed interfaces of the type library, after the pattern of COrderEntry in
-  /// BRASARA.cs: each one carries the Guid of its _X interface, and CoClass where an XClass exists.
+  /// COrderEntryClass.cs: each one carries the Guid of its _X interface, and CoClass where an XClass exists.
   /// </summary>
   [ComImport, CoClass(typeof(COrderHeaderClass)), TypeLibType(4162), Guid("9DAE1DC8-FDA3-4E39-B6A8-88B37DB85C48")]
   public interface COrderHeader : _COrderHeader
@@ -78,7 +78,7 @@ namespace BRASARA
   }
 
   /// <summary>
-  /// Event plumbing for __CAFID_EventProvider in Interop.BRASARA.cs: the provider adds and
+  /// Event plumbing for __CAFID_EventProvider in __CAFID_EventProvider.cs: the provider adds and
   /// removes handlers, and each handler gets a sink that the connection point calls back.
   /// </summary>
   public delegate void __CAFID_AccessCodeAcquiredEventHandler(string accessCode);

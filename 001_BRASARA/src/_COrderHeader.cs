@@ -8,7 +8,7 @@ namespace BRASARA
     /// COM interop view of an order header; member signatures and DispIds must match the registered
     /// type library or late-bound calls dispatch to the wrong member.
     /// </summary>
-    [ComImport, Guid("9DAE1DC8-FDA3-4E39-B6A8-88B37DB85C48"), TypeLibType((short) 0x10d0)]
+    [ComImport, Guid("9DAE1DC8-FDA3-4E39-B6A8-88B37DB85C48"), TypeLibType(0x10d0)]
     public interface _COrderHeader
     {
         [DispId(0x60030055), MethodImpl(MethodImplOptions.InternalCall)]

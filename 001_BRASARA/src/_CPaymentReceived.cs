@@ -8,7 +8,7 @@ namespace BRASARA
     /// Interop view of one received payment; card number and expiry come back as BSTRs marshalled
     /// to .NET strings.
     /// </summary>
-    [ComImport, Guid("CDF71EB0-F1E9-4295-8B20-26CA455102E0"), TypeLibType((short) 0x10d0)]
+    [ComImport, Guid("CDF71EB0-F1E9-4295-8B20-26CA455102E0"), TypeLibType(0x10d0)]
     public interface _CPaymentReceived
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x6003000a)] [return: MarshalAs(UnmanagedType.BStr)]

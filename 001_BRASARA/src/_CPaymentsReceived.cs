@@ -9,7 +9,7 @@ namespace BRASARA
     /// Interop view of a payment list; it derives from IEnumerable so foreach works over the COM
     /// collection.
     /// </summary>
-    [ComImport, Guid("2C168930-6984-4BCC-97D7-F3F28769F41F"), TypeLibType((short) 0x10d0)]
+    [ComImport, Guid("2C168930-6984-4BCC-97D7-F3F28769F41F"), TypeLibType(0x10d0)]
     public interface _CPaymentsReceived : IEnumerable
     {
         /// <summary>
@@ -35,7 +35,7 @@ namespace BRASARA
         /// DispId -4 is the standard COM enumerator slot; the custom marshaler turns the returned
         /// IEnumVARIANT into a .NET IEnumerator.
         /// </summary>
-        [DispId(-4), TypeLibFunc((short) 0x40), MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
+        [DispId(-4), TypeLibFunc(0x40), MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new IEnumerator GetEnumerator();
     }
 }

@@ -9,7 +9,7 @@ namespace BRASARA
     /// Interop contract for settling an order: payments, food stamps, comps, gratuity, receipts and
     /// closing the check.
     /// </summary>
-    [ComImport, Guid("9A643934-0EA3-4547-86FA-8D8FF759E2CB"), TypeLibType((short) 0x10d0)]
+    [ComImport, Guid("9A643934-0EA3-4547-86FA-8D8FF759E2CB"), TypeLibType(0x10d0)]
     public interface _CSettleOrder
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x60030000)]

@@ -9,7 +9,7 @@ namespace BRASARA {
     /// </summary>
     [System.Runtime.InteropServices.GuidAttribute("5A2FBD6D-2C96-4F37-B63C-74DDF8D32017")]
     [System.Runtime.InteropServices.ComImportAttribute()]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4304)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(4304)]
     public interface _CWSWorldGift {
         
         /// <summary>

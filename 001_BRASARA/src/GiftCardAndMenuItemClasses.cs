@@ -5,7 +5,7 @@ namespace BRASARA
     using System.Runtime.InteropServices;
 
 
-    #region Interface [CGiftCardParser]
+    #region Class [CGiftCardParserClass]
     /// <summary>
     /// COM coclass wrapper; the runtime creates the native object and forwards every member through
     /// the interfaces, so member order, DispIds and marshaling must match the type library exactly
@@ -49,7 +49,7 @@ namespace BRASARA
     }
     #endregion
 
-    #region Interface [CGiftResponse]
+    #region Class [CGiftResponseClass]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("A92F9399-C93C-4271-87E2-B1C2AAB7F44C")]
     [ClassInterface(ClassInterfaceType.None)]
@@ -78,7 +78,7 @@ namespace BRASARA
     }
     #endregion
 
-    #region Interface [CMenuItem]
+    #region Class [CMenuItemClass]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("C96952EF-32B4-4E43-8922-6363F6142488")]
     [ClassInterface(ClassInterfaceType.None)]

@@ -8,7 +8,7 @@ namespace BRASARA
     /// Each interface is a COM import: the Guid must match the registered type library, and the
     /// DispIds bind calls by dispatch ID, so editing either breaks the binding at run time.
     /// </summary>
-    [Guid("6DB2765B-2409-44B4-8F43-00CC4C059211"), TypeLibType((short) 0x10d0)]
+    [Guid("6DB2765B-2409-44B4-8F43-00CC4C059211"), TypeLibType(0x10d0)]
     [ComImport]
     public interface _CBatchResponse
     {
@@ -26,7 +26,7 @@ namespace BRASARA
         string GetResponseOriginString();
     }
 
-    [Guid("6FF8CF60-1060-4D5C-A9B9-28319E4F86C5"), TypeLibType((short) 0x10d0)]
+    [Guid("6FF8CF60-1060-4D5C-A9B9-28319E4F86C5"), TypeLibType(0x10d0)]
     [ComImport]
     public interface _CCreditResponse
     {
@@ -50,7 +50,7 @@ namespace BRASARA
         string GetCVVResponseString();
     }
 
-    [Guid("8051E443-A8B9-43CD-BD89-34967A83DD86"), TypeLibType((short) 0x10d0)]
+    [Guid("8051E443-A8B9-43CD-BD89-34967A83DD86"), TypeLibType(0x10d0)]
     [ComImport]
     public interface _CEmployeeFile
     {
@@ -69,7 +69,7 @@ namespace BRASARA
         string GetEmployeeFullName();
     }
 
-    [Guid("F74F0E15-7D6D-40E5-8780-4F8EC2902DDD"), TypeLibType((short) 0x10d0)]
+    [Guid("F74F0E15-7D6D-40E5-8780-4F8EC2902DDD"), TypeLibType(0x10d0)]
     [ComImport]
     public interface _CGiftCardParser
     {
@@ -86,7 +86,7 @@ namespace BRASARA
         void ClearMSRBuffer();
     }
 
-    [ComImport, Guid("33B42561-0536-43BD-A75B-AD97220E909E"), TypeLibType((short) 0x10d0)]
+    [ComImport, Guid("33B42561-0536-43BD-A75B-AD97220E909E"), TypeLibType(0x10d0)]
     public interface _CGiftResponse
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x60030000)]
@@ -104,7 +104,7 @@ namespace BRASARA
     /// property; giving them different DispIds would break late-bound calls. The getter returns
     /// EMenuItemTypes while the setter takes an int, so callers must cast when writing.
     /// </summary>
-    [Guid("716FF129-2C38-4903-A61C-31BD57A5FF97"), TypeLibType((short) 0x10d0), ComImport]
+    [Guid("716FF129-2C38-4903-A61C-31BD57A5FF97"), TypeLibType(0x10d0), ComImport]
     public interface _CMenuItem
     {
         [DispId(0x68030031), MethodImpl(MethodImplOptions.InternalCall), SpecialName]
