@@ -78,7 +78,7 @@ Public Class CommonClass2
     ''' The settings table with every column that SaveConfigSettings fills before it adds the
     ''' layout columns. The Config2 folder that the settings file goes into is made here.
     ''' </summary>
-    Public Shared Function CreateConnfigSettingsDataset() As DataSet
+    Public Shared Function CreateConfigSettingsDataset() As DataSet
         Dim ds As New DataSet("ConfigSettings")
         Dim dt As DataTable = ds.Tables.Add("Settings")
         For Each sColumn As String In New String() {"FileSavePath", "UserId", "Password", "StopReceivingOrders", "WTO", "TotalTimeOut",

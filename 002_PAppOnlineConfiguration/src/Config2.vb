@@ -1,5 +1,3 @@
-Imports System.io
-
 ''' <summary>
 ''' Process-wide settings held in shared fields. Every value is a string, and nothing here converts
 ''' or validates it. Connection and printer settings are stored encrypted with the C drive serial as
@@ -688,7 +686,7 @@ Public Class Config2
 
     ''' <summary>
     ''' Writes a fresh settings file holding a single row, built on the dataset from
-    ''' CreateConnfigSettingsDataset. Unlike Update, it does not read the existing file, so any rows
+    ''' CreateConfigSettingsDataset. Unlike Update, it does not read the existing file, so any rows
     ''' or extra columns the file held are lost.
     ''' </summary>
     Public Shared Sub SaveConfigSettings()
@@ -697,7 +695,7 @@ Public Class Config2
         Dim dr As DataRow
         Dim sClientMachineId As String
 
-        ds = CommonClass2.CreateConnfigSettingsDataset()
+        ds = CommonClass2.CreateConfigSettingsDataset()
         dr = ds.Tables(0).NewRow()
 
         sClientMachineId = CommonClass2.GetHardDiskSerialNo("C")
@@ -724,8 +722,7 @@ Public Class Config2
         dr("PostUrl") = CommonClass2.EncryptString128Bit(PostUrl, sClientMachineId)
         dr("XSLforPDF") = CommonClass2.EncryptString128Bit(XSLforPDF, sClientMachineId)
         dr("XSLforHTML") = CommonClass2.EncryptString128Bit(XSLforHTML, sClientMachineId)
-        ' This is the same property as XSDFileURL in Update; the class qualifier changes nothing.
-        dr("XSDFileURL") = CommonClass2.EncryptString128Bit(Config2.XSDFileURL, sClientMachineId)
+        dr("XSDFileURL") = CommonClass2.EncryptString128Bit(XSDFileURL, sClientMachineId)
         dr("AUTO_CONFIRM") = CommonClass2.EncryptString128Bit(AutoConfirm, sClientMachineId)
         dr("AUTO_CHECK_ORDERS") = CommonClass2.EncryptString128Bit(AutoCheckOrders, sClientMachineId)
         dr("HIDDEN_MODE") = CommonClass2.EncryptString128Bit(HiddenMode, sClientMachineId)

@@ -26,7 +26,6 @@ Public MustInherit Class I_PCLCMD
     ''' that must send other values overwrite the row after this returns.
     ''' </summary>
     Public Shared Function GetHeaderInformation(ByVal sCommandName As String) As DataTable
-        Dim sClientMachineId As String = String.Empty
         Dim drNew As DataRow
 
         Dim dtHeaderInformation As New DataTable

@@ -20,12 +20,12 @@ Public Class PCLCMD_GetPosURLs : Inherits I_PCLCMD
     ''' This overloads the base processCommand rather than overriding it. It builds the request,
     ''' posts it to PostUrl and returns the reply unchanged.
     ''' </summary>
-    Public Function processCommand(ByVal sXDSFileURL As String, ByVal PostUrl As String, ByVal userId As String, ByVal pwd As String, ByVal reqFor As String, ByVal ConfVer As String, ByVal clientMachineId As String) As String
+    Public Function processCommand(ByVal sXSDFileURL As String, ByVal PostUrl As String, ByVal userId As String, ByVal pwd As String, ByVal reqFor As String, ByVal ConfVer As String, ByVal clientMachineId As String) As String
         Dim sReturnXML As String
         Dim cmdXML As String = String.Empty
         sReturnXML = String.Empty
 
-        cmdXML = PrepareCommandXML(sXDSFileURL, userId, pwd, reqFor, ConfVer, clientMachineId)
+        cmdXML = PrepareCommandXML(sXSDFileURL, userId, pwd, reqFor, ConfVer, clientMachineId)
         ' This flag is process-wide, so later requests made through ServicePointManager also send
         ' their body without waiting for a 100-Continue reply.
         System.Net.ServicePointManager.Expect100Continue = False
@@ -40,7 +40,7 @@ Public Class PCLCMD_GetPosURLs : Inherits I_PCLCMD
     ''' <summary>
     ''' Create XML Dataset that needs to be sent to the Command
     ''' </summary>
-    Private Function PrepareCommandXML(ByVal sXDSFileURL As String, ByVal userId As String, ByVal pwd As String, ByVal reqFor As String, ByVal confVer As String, ByVal clientMachineId As String) As String
+    Private Function PrepareCommandXML(ByVal sXSDFileURL As String, ByVal userId As String, ByVal pwd As String, ByVal reqFor As String, ByVal confVer As String, ByVal clientMachineId As String) As String
         Dim ds As New DataSet
         Dim dtHeaderInformation, dtErrorInformation As DataTable
         Dim sXMLString As String = String.Empty
@@ -73,11 +73,11 @@ Public Class PCLCMD_GetPosURLs : Inherits I_PCLCMD
 
         ' For example, "base/xsd" becomes "base/xsd/PCL_GetPendingOrders.xsd". A trailing slash on
         ' the argument gives a double slash.
-        sXDSFileURL = sXDSFileURL & "/PCL_GetPendingOrders.xsd"
+        sXSDFileURL = sXSDFileURL & "/PCL_GetPendingOrders.xsd"
 
         ' This only matches the bare root tag. If GetXml writes a namespace or attributes on
         ' pAppCommand, the schema attributes are not added.
-        sXMLString = sXMLString.Replace("<pAppCommand>", "<pAppCommand xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xsi:noNamespaceSchemaLocation = """ & sXDSFileURL & """>")
+        sXMLString = sXMLString.Replace("<pAppCommand>", "<pAppCommand xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xsi:noNamespaceSchemaLocation = """ & sXSDFileURL & """>")
 
         Return sXMLString
     End Function
