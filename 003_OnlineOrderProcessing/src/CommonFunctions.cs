@@ -122,7 +122,7 @@ namespace OnlineOrderProcessing
             catch (Exception exp)
             {
                 WriteLog(exp);
-                return exp.Message.ToString();
+                return exp.Message;
             }
         }
 

@@ -221,7 +221,7 @@ namespace OnlineOrderProcessing
                 // The error is logged and its message handed back to the caller as the return
                 // value.
                 clsCF.WriteLog(ex);
-                return ex.Message.ToString();
+                return ex.Message;
             }
         }
     }

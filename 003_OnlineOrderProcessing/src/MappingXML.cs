@@ -92,7 +92,7 @@ namespace OnlineOrderProcessing
             }
             catch (Exception Ex)
             {
-                return Ex.Message.ToString();
+                return Ex.Message;
             }
             // Reached when the reply is empty or carries no mapping rows, meaning the station
             // already has the newest mapping.

@@ -541,9 +541,9 @@ namespace OnlineOrderProcessing
                 DataRow drCC = dtCC.NewRow();
                 // CMI is the client ID with RL_ID appended directly, with no separator. For
                 // example, client "A7" with RL_ID 12 gives "A712".
-                drCC["CMI"] = ClientMcId.ToString() + RestLocId;
-                drCC["UI"] = ClientUserId.ToString();
-                drCC["PW"] = ClientUserPwd.ToString();
+                drCC["CMI"] = ClientMcId + RestLocId;
+                drCC["UI"] = ClientUserId;
+                drCC["PW"] = ClientUserPwd;
                 drCC["MNAM"] = fileName;
                 drCC["IAR"] = "true";
                 dtCC.Rows.Add(drCC);
@@ -619,12 +619,12 @@ namespace OnlineOrderProcessing
                 System.IO.Stream objrequestStream = objFTPRequest.GetRequestStream();
 
                 //Reads the specified bytes from file and write to FTP Site
-                int byteslda = objfileStream.Read(arrbuff, 0, intBufferSize);
+                int bytesRead = objfileStream.Read(arrbuff, 0, intBufferSize);
                 // Read returns 0 only at the end of the file, which ends the copy.
-                while ((byteslda != 0))
+                while ((bytesRead != 0))
                 {
-                    objrequestStream.Write(arrbuff, 0, byteslda);
-                    byteslda = objfileStream.Read(arrbuff, 0, intBufferSize);
+                    objrequestStream.Write(arrbuff, 0, bytesRead);
+                    bytesRead = objfileStream.Read(arrbuff, 0, intBufferSize);
                 }
 
                 //Close the Request stream
@@ -684,7 +684,6 @@ namespace OnlineOrderProcessing
         #region GetFileList
         public string[] GetFileList(string ftpLnks, string ftpUName, string ftpPwd, string dirName)
         {
-            string[] downloadFiles;
             System.Text.StringBuilder result = new System.Text.StringBuilder();
             System.Net.WebResponse response = null;
             System.IO.StreamReader reader = null;
@@ -692,10 +691,10 @@ namespace OnlineOrderProcessing
             {
                 // A "/" is appended so the listing is of the directory ftpLnks rather than of a
                 // file.
-                System.Uri urlrDir = new System.Uri(ftpLnks + "/");
+                System.Uri urlDir = new System.Uri(ftpLnks + "/");
                 System.Net.FtpWebRequest reqFTP;
 
-                reqFTP = (System.Net.FtpWebRequest)System.Net.FtpWebRequest.Create(urlrDir);
+                reqFTP = (System.Net.FtpWebRequest)System.Net.FtpWebRequest.Create(urlDir);
                 reqFTP.UseBinary = true;
                 reqFTP.Credentials = new System.Net.NetworkCredential(ftpUName, ftpPwd);
                 reqFTP.Method = System.Net.WebRequestMethods.Ftp.ListDirectory;
@@ -735,8 +734,7 @@ namespace OnlineOrderProcessing
                 if (response != null)
                     response.Close();
 
-                downloadFiles = null;
-                return downloadFiles;
+                return null;
             }
         }
         #endregion

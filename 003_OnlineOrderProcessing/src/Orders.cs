@@ -230,12 +230,12 @@ namespace OnlineOrderProcessing
 
                 // This rewrites MenuItemId in dsOrderDetails, not in ds. ds is re-copied further
                 // down so the item loop sees the POS IDs.
-                string temp1 = GetAldeloMenuItemIds(ref dsOrderDetails, ref dsMappingXML);
-                if (temp1 != "")
+                string itemMappingError = GetAldeloMenuItemIds(ref dsOrderDetails, ref dsMappingXML);
+                if (itemMappingError != "")
                 {
                     objPCL.processCommand(PostUrl, 24,
-                        temp1, long.Parse(ds.Tables["Order"].Rows[0]["OrderId"].ToString()), "Failed", "");
-                    clsCF.WriteLog(temp1);
+                        itemMappingError, long.Parse(ds.Tables["Order"].Rows[0]["OrderId"].ToString()), "Failed", "");
+                    clsCF.WriteLog(itemMappingError);
                     finalMess = "Failed";
                     return finalMess;
                 }
@@ -243,17 +243,17 @@ namespace OnlineOrderProcessing
 
                 // The online IDs in dsOrderDetails are overwritten in place with POS IDs. When
                 // this fails, dsOrderDetails is already part rewritten.
-                string temp = GetAldeloMenuAddOnOptionId(ref dsOrderDetails, ref dsMappingXML, dsConfig);
+                string addOnMappingError = GetAldeloMenuAddOnOptionId(ref dsOrderDetails, ref dsMappingXML, dsConfig);
                 // This runs after the add-on IDs are mapped to POS modifier IDs, so the header
                 // rows it adds, which already hold POS IDs, never go through the online-to-POS
                 // mapping. It also sorts the rows by label, and that sets the order in which
                 // modifiers are added under each item.
                 InsertRowInMenuModifier(ref dsOrderDetails, dsConfig);
-                if (temp != "")
+                if (addOnMappingError != "")
                 {
                     objPCL.processCommand(PostUrl, 24,
-                        temp, long.Parse(ds.Tables["Order"].Rows[0]["OrderId"].ToString()), "Failed", "");
-                    clsCF.WriteLog(temp);
+                        addOnMappingError, long.Parse(ds.Tables["Order"].Rows[0]["OrderId"].ToString()), "Failed", "");
+                    clsCF.WriteLog(addOnMappingError);
                     finalMess = "Failed";
                     return finalMess;
                 }
@@ -436,14 +436,14 @@ namespace OnlineOrderProcessing
                                         specialInstructions += "...";
                                     }
                                 }
-                                AddSpecialInstructions(specialInstructions, Convert.ToInt32(sysItemID), oe, (object)outTran);
+                                AddSpecialInstructions(specialInstructions, Convert.ToInt32(sysItemID), oe, outTran);
                                 break;
                             }
                             else
                             {
                                 // menuItemId here is whatever the last item in the loop set, which
                                 // is a POS ID.
-                                string query = "Select * from MenuItems where MenuItemID=" + (int)menuItemId;
+                                string query = "Select * from MenuItems where MenuItemID=" + menuItemId;
                                 DataSet dsCatGroup = clsCF.dsQueryResult(query);
                                 if (string.IsNullOrEmpty(Convert.ToString(dsCatGroup.Tables["DataRow"].Rows[0]["MenuGroupID"]))
                                     || string.IsNullOrEmpty(Convert.ToString(dsCatGroup.Tables["DataRow"].Rows[0]["MenuCategoryID"])))
@@ -572,7 +572,7 @@ namespace OnlineOrderProcessing
                 }
                 else
                 {
-                    NotifyMess = "POS Message : Order could not be saved for Online Order Id : " + long.Parse(dsOrderDetails.Tables["Order"].Rows[0]["OrderId"].ToString()) + " Because Of Following Exception : " + e.Message.ToString();
+                    NotifyMess = "POS Message : Order could not be saved for Online Order Id : " + long.Parse(dsOrderDetails.Tables["Order"].Rows[0]["OrderId"].ToString()) + " Because Of Following Exception : " + e.Message;
                     objPCL.processCommand(PostUrl, 30,
                       NotifyMess, long.Parse(dsOrderDetails.Tables["Order"].Rows[0]["OrderId"].ToString()), "Failed", "");
                 }
@@ -660,10 +660,10 @@ namespace OnlineOrderProcessing
                 }
                 return strError;
             }
-            catch (Exception Ex1)
+            catch (Exception Ex)
             {
-                clsCF.WriteLog(Ex1);
-                throw Ex1;
+                clsCF.WriteLog(Ex);
+                throw Ex;
             }
         }
 
@@ -968,10 +968,10 @@ namespace OnlineOrderProcessing
                 clsCF.WriteLog(Ex);
                 throw Ex;
             }
-            catch (Exception Ex23)
+            catch (Exception Ex)
             {
-                clsCF.WriteLog(Ex23);
-                throw Ex23;
+                clsCF.WriteLog(Ex);
+                throw Ex;
             }
         }
 
@@ -1007,10 +1007,10 @@ namespace OnlineOrderProcessing
                 }
                 return "";
             }
-            catch (Exception Ex1)
+            catch (Exception Ex)
             {
-                clsCF.WriteLog(Ex1);
-                throw Ex1;
+                clsCF.WriteLog(Ex);
+                throw Ex;
             }
         }
 

@@ -38,7 +38,6 @@ namespace OnlineOrderProcessing
 
         CommonFunctions clsCF = new CommonFunctions();
         PAppOnlineConfiguration.CommonClass1 clsCC = new PAppOnlineConfiguration.CommonClass1();
-        PAppOnlineConfiguration.Config2 clsCfg = new PAppOnlineConfiguration.Config2();
         clsProcessOnlineOrders objProOnline = new clsProcessOnlineOrders();
 
         DataSet ds;
@@ -297,8 +296,6 @@ namespace OnlineOrderProcessing
                     CreateDataDirectory();
                     CreateDirectoryForOrders();
                     objProOnline.CreateLogFileFolder();
-
-                    DataSet temp = new DataSet();
                 }
             }
             catch (Exception ex)
@@ -335,13 +332,13 @@ namespace OnlineOrderProcessing
                     // Parsed as long from row 0 of the MenuXmlVersionNumber table; a missing
                     // table, an empty table or a non-numeric value throws here, before anything is
                     // written, and the handler below turns the label red.
-                    long menuversionUS = long.Parse(dsConfig.Tables["MenuXmlVersionNumber"].Rows[0]["MenuXmlVersion"].ToString());
+                    long menuVersion = long.Parse(dsConfig.Tables["MenuXmlVersionNumber"].Rows[0]["MenuXmlVersion"].ToString());
 
                     // Each click raises the version by exactly one, so a saved value of 41 is
                     // written back as "42"; clicking twice without exporting skips a number.
-                    menuversionUS++;
+                    menuVersion++;
 
-                    dsConfig.Tables["MenuXmlVersionNumber"].Rows[0]["MenuXmlVersion"] = menuversionUS.ToString();
+                    dsConfig.Tables["MenuXmlVersionNumber"].Rows[0]["MenuXmlVersion"] = menuVersion.ToString();
 
                     // The table is encrypted in place before the write, so the settings file on
                     // disk holds the encrypted form, as it was read.
@@ -360,9 +357,9 @@ namespace OnlineOrderProcessing
                     DataSet dsSettings = new DataSet();
                     dsSettings.ReadXml(clsCC.GetDataStartupPath() + "Config2\\ConfigSettings.xml");
                     PAppOnlineConfiguration.Config2.Fill(dsSettings);
-                    objmenu.CreateMenuXMLForMET(ref ds, menuversionUS.ToString(), PAppOnlineConfiguration.Config2.ClientMachineId, PAppOnlineConfiguration.Config2.UserId, PAppOnlineConfiguration.Config2.Password);
+                    objmenu.CreateMenuXMLForMET(ref ds, menuVersion.ToString(), PAppOnlineConfiguration.Config2.ClientMachineId, PAppOnlineConfiguration.Config2.UserId, PAppOnlineConfiguration.Config2.Password);
 
-                    menuversionUS = 0;
+                    menuVersion = 0;
                 }
             }
             catch (System.Reflection.TargetInvocationException ex)
@@ -405,7 +402,7 @@ namespace OnlineOrderProcessing
                
                 if (MSGCheckResult == DialogResult.OK)     
                 {
-                    lblFilePath.Text = fDialog.FileName.ToString();
+                    lblFilePath.Text = fDialog.FileName;
                 }
                 else
                 {
