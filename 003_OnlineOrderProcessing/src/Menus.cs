@@ -541,9 +541,9 @@ namespace OnlineOrderProcessing
                 DataRow drCC = dtCC.NewRow();
                 // CMI is the client ID with RL_ID appended directly, with no separator. For
                 // example, client "A7" with RL_ID 12 gives "A712".
-                drCC["CMI"] = ClientMcId + RestLocId;
-                drCC["UI"] = ClientUserId;
-                drCC["PW"] = ClientUserPwd;
+                drCC["CMI"] = ClientMcId.ToString() + RestLocId;
+                drCC["UI"] = ClientUserId.ToString();
+                drCC["PW"] = ClientUserPwd.ToString();
                 drCC["MNAM"] = fileName;
                 drCC["IAR"] = "true";
                 dtCC.Rows.Add(drCC);
